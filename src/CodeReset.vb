@@ -57,8 +57,8 @@ Public Class CodeReset
         ' passed.
         DateLimit = DateAdd(DateInterval.Day, -1, DateNow)
         ' Formats the date as yyyyMMdd, e.g. 2013-10-22 gives "20131022".
-        SaveToday = Year(DateNow) & Strings.Right("0" & Month(DateNow), 2) & Strings.Right("0" & Day(DateNow), 2)
-        SaveLimit = Year(DateLimit) & Strings.Right("0" & Month(DateLimit), 2) & Strings.Right("0" & Day(DateLimit), 2)
+        SaveToday = Year(DateNow) & Strings.Right("0" & Month(DateNow), 2) & Strings.Right("0" & DateAndTime.Day(DateNow), 2)
+        SaveLimit = Year(DateLimit) & Strings.Right("0" & Month(DateLimit), 2) & Strings.Right("0" & DateAndTime.Day(DateLimit), 2)
         '================DOWN 10/29
         RegWrite(CStr(DateNow), SaveToday, SaveLimit, "0")
         '================UP 10/29
@@ -218,7 +218,7 @@ Public Class CodeReset
         BaseData(1) = Strings.Left(Year(DataToday).ToString, 2)
         BaseData(2) = Strings.Right("0" & Strings.Right(Year(DataToday).ToString, 2), 2)
         BaseData(3) = Strings.Right("0" & Month(DataToday).ToString, 2)
-        BaseData(4) = Strings.Right("0" & Day(DataToday).ToString, 2)
+        BaseData(4) = Strings.Right("0" & DateAndTime.Day(DataToday).ToString, 2)
         BaseData(5) = "99"
         ' The label text must be numeric, or CDbl below throws.
         BaseData(6) = StartPage.lblErrNo.Text

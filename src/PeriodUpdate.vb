@@ -226,7 +226,7 @@ Public Class PeriodUpdate
         CodeCheckFlg = "Bad"
     End Sub
     '-----製品管理プログラムの設定読込み関数（製品管理プログラムでは必須）-----
-    Private Sub RegLoad()
+    Friend Sub RegLoad()
         'ＩＤ１
         ProductID1 = GetSetting("Magte", "Oin", "Iste", "")
         LimDate1 = GetSetting("Magte", "Oin", "Wklt", "")
@@ -433,7 +433,7 @@ Public Class PeriodUpdate
         End If
         '利用期限ＩＤの更新と書込み
         RegHostID = Mid(ProductID1, 1, 8)                                                                                   '１６進数製品連番取得
-        LimData = (Year(ToContinue) & Strings.Right("0" & Month(ToContinue), 2) & Strings.Right("0" & Day(ToContinue), 2)) '新しい期限を１６進連番に
+        LimData = (Year(ToContinue) & Strings.Right("0" & Month(ToContinue), 2) & Strings.Right("0" & DateAndTime.Day(ToContinue), 2)) '新しい期限を１６進連番に
         ChangeHex(CDbl(RegHostID + LimData))
         AlphaShift(Ret_Base16, 2, "O")                              'Base16>暗号化Base16
         SaveSetting("Magte", "Oin", "Wklt", "Z" & Rec_Locate)
@@ -445,6 +445,10 @@ Public Class PeriodUpdate
         SaveSetting("Magte", "Oin", "Hnst", "X0" & str_HostID5 & Ret_HostName)      'ＰＣ名の取得
         '-----ここに利用期限を記載する表示を戻す処理を入れる-----
         StartPage.lblTryFlag.Text = "No"
+        LimitDisplay(LimData)
+    End Sub
+    '-----利用期限（yyyyMMdd）をStartPageに表示する（起動時のStartPageからも呼ぶ）-----
+    Friend Sub LimitDisplay(LimData As String)
         If Mid(LimData, 1, 4) > "2045" Then                                     '４ケタ年限ＯＫの所
             StartPage.lblUsingPeriod.Text = Format(Today, "yyyy/MM/dd")         '４ケタのとき
         Else
@@ -471,7 +475,7 @@ Public Class PeriodUpdate
             End If
         End If
     End Sub
-    Private Sub HostNameGet()
+    Friend Sub HostNameGet()
         Dim HostName As String = System.Net.Dns.GetHostName()
         Dim i As Integer
         Dim arrHostID(50) As String
