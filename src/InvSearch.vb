@@ -62,7 +62,7 @@ Public Class InvSearch
     End Sub
 
     Private Sub btnBack_Click(sender As Object, e As EventArgs) Handles btnBack.Click
-        dgvData.DataSource = "" '空を返す
+        dgvData.DataSource = Nothing '空を返す
         lblDataTerm.Text = ""
         btnExcelOut.Enabled = False
         Me.Close()
@@ -78,7 +78,7 @@ Public Class InvSearch
         ' The mode is stored in the hidden label before searching. SearchDisp, the cell colouring
         ' and both exports read it from there.
         lblButtonStatus.Text = "Furyou"
-        dgvData.DataSource = "" '空を返す
+        dgvData.DataSource = Nothing '空を返す
         ' Must run before SearchDisp, because the grid headers come from RecentDataTerm.
         RecentSearch()
         If ErrFlag = "Err" Then Return
@@ -101,7 +101,7 @@ Public Class InvSearch
     Private Sub btnMainasuInv_Click(sender As Object, e As EventArgs) Handles btnMainasuInv.Click
         ' Same flow as btnSearch_Click, with the negative-stock mode stored instead.
         lblButtonStatus.Text = "Mainasu"
-        dgvData.DataSource = "" '空を返す
+        dgvData.DataSource = Nothing '空を返す
         RecentSearch()
         If ErrFlag = "Err" Then Return
         SearchDisp()
@@ -139,7 +139,7 @@ Public Class InvSearch
     ''' the store and period of the result on screen. The mode label is left as it was.
     ''' </summary>
     Private Sub StatusChange()
-        dgvData.DataSource = "" '空を返す
+        dgvData.DataSource = Nothing '空を返す
         lblDataTerm.Text = ""
         btnExcelOut.Enabled = False
     End Sub

@@ -30,7 +30,7 @@ Public Class PrdSearch
         lblCaution.Text = ""
         lblCaution.Visible = False
         txtSearch.Text = ""
-        dgvData.DataSource = ""
+        dgvData.DataSource = Nothing
         '直近在庫データの取込 or CSV出力確認
         CorrectDataList()
     End Sub

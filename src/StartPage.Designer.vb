@@ -63,7 +63,7 @@ Partial Class StartPage
         'btnEnd
         '
         Me.btnEnd.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.btnEnd.Location = New System.Drawing.Point(1100, 34)
+        Me.btnEnd.Location = New System.Drawing.Point(1000, 34)
         Me.btnEnd.Margin = New System.Windows.Forms.Padding(7, 6, 7, 6)
         Me.btnEnd.Name = "btnEnd"
         Me.btnEnd.Size = New System.Drawing.Size(243, 70)
