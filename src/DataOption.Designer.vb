@@ -401,7 +401,6 @@ Partial Class DataOption
         Me.Panel3.Name = "Panel3"
         Me.Panel3.Size = New System.Drawing.Size(1139, 342)
         Me.Panel3.TabIndex = 97
-        Me.Panel3.Visible = False
         '
         'Label13
         '
@@ -468,7 +467,6 @@ Partial Class DataOption
         Me.Label2.Size = New System.Drawing.Size(231, 24)
         Me.Label2.TabIndex = 98
         Me.Label2.Text = "薬価基準データの読込"
-        Me.Label2.Visible = False
         '
         'btnPeriodUpdate
         '

@@ -148,19 +148,19 @@ Public Class DataOption
         ' The label text is the only record of whether a file was found; this text must match the
         ' one File_Check writes exactly.
         If Not lblNHI_Nai.Text = "「薬価ファイル」がありません" Then
-            FinfoNai = New IO.FileInfo(FileLocation & "\" & lblNHI_Nai.Text)
+            FinfoNai = New IO.FileInfo(Replace(FileLocation & "\" & lblNHI_Nai.Text, "\", "/"))
             bytLength = bytLength + FinfoNai.Length
         End If
         If Not lblNHI_Inj.Text = "「薬価ファイル」がありません" Then
-            FinfoInj = New IO.FileInfo(FileLocation & "\" & lblNHI_Inj.Text)
+            FinfoInj = New IO.FileInfo(Replace(FileLocation & "\" & lblNHI_Inj.Text, "\", "/"))
             bytLength = bytLength + FinfoInj.Length
         End If
         If Not lblNHI_Gai.Text = "「薬価ファイル」がありません" Then
-            FinfoGai = New IO.FileInfo(FileLocation & "\" & lblNHI_Gai.Text)
+            FinfoGai = New IO.FileInfo(Replace(FileLocation & "\" & lblNHI_Gai.Text, "\", "/"))
             bytLength = bytLength + FinfoGai.Length
         End If
         If Not lblNHI_Shi.Text = "「薬価ファイル」がありません" Then
-            FinfoShi = New IO.FileInfo(FileLocation & "\" & lblNHI_Shi.Text)
+            FinfoShi = New IO.FileInfo(Replace(FileLocation & "\" & lblNHI_Shi.Text, "\", "/"))
             bytLength = bytLength + FinfoShi.Length
         End If
 
@@ -445,7 +445,7 @@ Public Class DataOption
         ComData.Parameters.Clear()
         ' These run over the whole NHI table after each file, so earlier rows are processed again;
         ' the result does not change on repeats. The replace must come first: it yields full-width
-        ' ｍｇ, which StrConv mode 4 (narrow) then turns into half-width mg.
+        ' ｍｇ, which StrConv mode 4 (wide) keeps, while it turns the rest of the name full-width.
         ComData.CommandText = "UPDATE NHI SET NHI.ProductName = Replace([NHI]![ProductName],'㎎','ｍｇ');"
         ComData.ExecuteNonQuery()
         ComData.CommandText = "UPDATE NHI SET NHI.ProductName = StrConv([NHI]![ProductName],4);"
