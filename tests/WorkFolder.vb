@@ -56,6 +56,7 @@ Public MustInherit Class WorkFolder
     Public Sub Dispose() Implements IDisposable.Dispose
         Environment.CurrentDirectory = Before
         Db.Close()
+        If GetSetting("Magte", "Oin", "Iste") <> "" Then DeleteSetting("Magte")
         Directory.Delete(Root, True)
     End Sub
 End Class
