@@ -383,7 +383,7 @@ Public Class DataOption
                     tmpData = Replace(tmpData, "'", "")
 
                     'コード番号　KEY
-                    If ComCount = 1 And ExcelFlag.Tables(0).Rows(ExcelCount).Item(1) <> "" Then
+                    If ComCount = 1 AndAlso ExcelFlag.Tables(0).Rows(ExcelCount).Item(1) <> "" Then
                         tmpHCode = ExcelFlag.Tables(0).Rows(ExcelCount).Item(1)
                     End If
                     '成分名
@@ -556,11 +556,11 @@ Public Class DataOption
         If DsData.Tables(0).Rows.Count > 0 Then
             For Each MyRow In DsData.Tables(0).Rows
                 ' If several PhName rows exist, the last one read sets the selection.
-                If MyRow("DataFlag") = "PhName" Then
+                If MyRow("DataFlag").ToString = "PhName" Then
                     cbbPhName.SelectedValue = MyRow("PhData")
                 End If
-                If MyRow("DataFlag") = "EXCEL" Then
-                    If MyRow("PhData") = "EXCEL" Then
+                If MyRow("DataFlag").ToString = "EXCEL" Then
+                    If MyRow("PhData").ToString = "EXCEL" Then
                         Me.rbnExcel.Checked = True
                     Else
                         Me.rbnCSV.Checked = True

@@ -10,8 +10,8 @@ Public Class InvSearch
     ''' </summary>
     Private FilePathEX As String = "c:\YosoZaiko\出力"
     ''' <summary>
-    ''' Set to "Err" by RecentSearch when DataDate has no rows. The search handlers then return
-    ''' before SearchDisp.
+    ''' Set to "Err" by RecentSearch when DataDate has no rows, and cleared by its next run. The
+    ''' search handlers then return before SearchDisp.
     ''' </summary>
     Private ErrFlag As String = ""
     ''' <summary>
@@ -177,16 +177,17 @@ Public Class InvSearch
         itemSQL = "SELECT PhData, DataFlag FROM(BasePhData);"
         daExcel = New System.Data.OleDb.OleDbDataAdapter(itemSQL, cn)
         daExcel.Fill(ds, "NewTBL")
+        btnExcelOut.Text = "画面 CSV出力"
         If ds.Tables(0).Rows.Count > 0 Then
             For Each dr In ds.Tables(0).Rows
-                If dr("DataFlag") = "PhName" Then
+                If dr("DataFlag").ToString = "PhName" Then
                     ' The stored value must match a PhName in the list exactly for the
                     ' preselection to take.
                     cbbPhName.SelectedValue = dr("PhData")
                 End If
-                If dr("DataFlag") = "EXCEL" Then
+                If dr("DataFlag").ToString = "EXCEL" Then
                     ' Only a PhData of "EXCEL" selects Excel output; any other value selects CSV.
-                    If dr("PhData") = "EXCEL" Then
+                    If dr("PhData").ToString = "EXCEL" Then
                         btnExcelOut.Text = "画面 EXCEL出力"
                     Else
                         btnExcelOut.Text = "画面 CSV出力"
@@ -483,6 +484,7 @@ Public Class InvSearch
         Dim da_mst As New System.Data.OleDb.OleDbDataAdapter
         Dim dr_mst As DataRow
         Dim sql_mst As String = ""
+        ErrFlag = ""
         cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         cn.Open()
         cmd = cn.CreateCommand
@@ -499,6 +501,7 @@ Public Class InvSearch
             ' here and stopped.
             MsgBox("Net-αデータが読み込まれていません。")
             ErrFlag = "Err"
+            cn.Close()
             Return
         End If
         cmd.Dispose()
@@ -754,7 +757,7 @@ Public Class InvSearch
         btnExcelOut.Enabled = False
         btnBack.Enabled = False
         ' The export kind is chosen by the caption that CorrectDataList sets. If BasePhData has no
-        ' EXCEL row, the caption keeps its designer text and neither export runs.
+        ' EXCEL row, the caption is the CSV one.
         If btnExcelOut.Text = "画面 EXCEL出力" Then
             'EXCEL書出
             ExcelOut()
@@ -1018,8 +1021,10 @@ Public Class InvSearch
             Marshal.ReleaseComObject(xlsBook)
             xlsApp.Quit()
             Marshal.ReleaseComObject(xlsApp)
+            xlsApp = Nothing
             MsgBox("ファイルの書出し終了")
         Catch ex As Exception
+            cn.Close()
             MsgBox("Excelのエラーです。CSV出力に変更してください。")
         End Try
     End Sub
@@ -1141,7 +1146,14 @@ Public Class InvSearch
         End If
         '書出ファイル宣言
         '(0)Encoding.GetEncoding("")でOSごとに文字コードを指定する 
-        Dim objWriter As New System.IO.StreamWriter(FilePathCSV, False, System.Text.Encoding.GetEncoding("shift_jis"))
+        Dim objWriter As System.IO.StreamWriter
+        Try
+            objWriter = New System.IO.StreamWriter(FilePathCSV, False, System.Text.Encoding.GetEncoding("shift_jis"))
+        Catch ex As Exception
+            cn.Close()
+            MsgBox("ファイルの書出しに失敗しました。" & vbCrLf & ex.Message)
+            Exit Sub
+        End Try
         Dim dataFromArray As String = ""
         If lblButtonStatus.Text = "Furyou" Then
             dataFromArray = """" & cbbPhName.SelectedValue.ToString & " 不動在庫_" & Periodterm & """"

@@ -115,10 +115,11 @@ Public Class PrdSearch
         objda2.Fill(objds3, "NewTBL")
 
         Dim objdr As DataRow
+        btnExcelOut.Text = "画面 CSV出力"
         If objds3.Tables(0).Rows.Count > 0 Then
             For Each objdr In objds3.Tables(0).Rows
-                If objdr("DataFlag") = "EXCEL" Then
-                    If objdr("PhData") = "EXCEL" Then
+                If objdr("DataFlag").ToString = "EXCEL" Then
+                    If objdr("PhData").ToString = "EXCEL" Then
                         btnExcelOut.Text = "画面 EXCEL出力"
                     Else
                         btnExcelOut.Text = "画面 CSV出力"
@@ -175,6 +176,7 @@ Public Class PrdSearch
             ' month columns with whatever the array held before, or with nothing on the first
             ' search.
             MsgBox("Net-αデータが読み込まれていません。")
+            objcon1.Close()
             Exit Sub
         End If
         '後始末
@@ -532,8 +534,7 @@ Public Class PrdSearch
     End Sub
 
     ''' <summary>
-    ''' The dispatch relies on the exact button text set in CorrectDataList, so any other text, such
-    ''' as the designer default, runs neither export.
+    ''' The dispatch relies on the exact button text set in CorrectDataList.
     ''' </summary>
     Private Sub btnExcelOut_Click(sender As Object, e As EventArgs) Handles btnExcelOut.Click
         ' The buttons are disabled so no second export or new search can start while the file is
@@ -729,6 +730,7 @@ Public Class PrdSearch
         Catch ex As Exception
             ' Switching to CSV means changing the BasePhData setting that CorrectDataList reads
             ' when the form loads.
+            objcon1.Close()
             MsgBox("Excelのエラーです。CSV出力に変更してください。")
         End Try
     End Sub
@@ -763,7 +765,14 @@ Public Class PrdSearch
         Dim strCSVFile As String = FilePathEX & "\品目検索.csv"
         ' False overwrites any earlier file. Readers must decode the file as Shift_JIS, and
         ' characters outside that code page are replaced when written.
-        Dim sw As StreamWriter = New StreamWriter(strCSVFile, False, System.Text.Encoding.GetEncoding("shift_jis"))
+        Dim sw As StreamWriter
+        Try
+            sw = New StreamWriter(strCSVFile, False, System.Text.Encoding.GetEncoding("shift_jis"))
+        Catch ex As Exception
+            objcon1.Close()
+            MsgBox("ファイルの書出しに失敗しました。" & vbCrLf & ex.Message)
+            Exit Sub
+        End Try
         Dim OutLine As String = ""
         ' The title line is a single quoted field, while the header line below has 17 fields.
         OutLine = """" & " 品目検索" & """"

@@ -59,7 +59,7 @@ Public Class StartPage
         lblNhiDataDate.ForeColor = Color.Red
         lblNhiDataDate.Text = "未読込"
         For Each MyRow In DsData.Tables(0).Rows
-            If MyRow("DataFlag") = "NHI" Then
+            If MyRow("DataFlag").ToString = "NHI" Then
                 lblNhiDataDate.ForeColor = Color.Black
                 lblNhiDataDate.Text = MyRow("PhData") & "版 読込済"
             End If

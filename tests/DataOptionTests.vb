@@ -35,6 +35,26 @@ Public Class DataOptionTests
     End Sub
 
     <Fact>
+    Public Sub ARowWithoutACodeIsLoadedUnderADash()
+        Using book As New ClosedXML.Excel.XLWorkbook, stream As New MemoryStream
+            Dim sheet = book.Worksheets.Add("注射薬")
+            For c = 1 To 15
+                sheet.Cell(1, c).Value = "列" & c
+            Next
+            sheet.Cell(1, 13).Value = "薬価"
+            sheet.Cell(2, 3).Value = "成分"
+            sheet.Cell(2, 13).Value = "5.5"
+            book.SaveAs(stream)
+            File.WriteAllBytes(Path.Combine(NhiFolder, "tp20240501-01_2.xls"), stream.ToArray())
+        End Using
+        Using form = Open(), msg As New MsgBoxes("Yes", "OK")
+            form.btnNHIload.PerformClick()
+            Assert.Equal("「薬価基準」読込完了", msg.Texts.Last())
+        End Using
+        Assert.Equal({"-", "成分", "－", "5.5"}, Rows("SELECT NHI_Code, CompName, ProductName, NHI FROM NHI")(0).ItemArray.Select(Function(v) CStr(v)).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub WithoutDrugPriceFilesTheLoadStaysDisabled()
         Using form = Open()
             Assert.Equal("「薬価ファイル」がありません", form.lblNHI_Nai.Text)

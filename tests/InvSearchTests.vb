@@ -89,7 +89,7 @@ Public Class InvSearchTests
     <Fact>
     Public Sub CsvExportNamesTheFileAfterModePeriodAndStore()
         Using form = Open("A薬局"), msg As New MsgBoxes
-            Assert.Equal("btnExcelOut", form.btnExcelOut.Text)
+            Assert.Equal("画面 CSV出力", form.btnExcelOut.Text)
             Sql("INSERT INTO BasePhData VALUES ('CSV', 'EXCEL')")
         End Using
         Using form = Open("A薬局"), msg As New MsgBoxes
@@ -107,6 +107,25 @@ Public Class InvSearchTests
         Dim minus = File.ReadAllLines(Path.Combine(Output, "マイナス在庫_全店舗.csv"), sjis)
         Assert.Equal(""" 全店舗 マイナス在庫""", minus(0))
         Assert.Equal(4, minus.Length)
+        Directory.Delete(Output, True)
+        Using form = Open("A薬局"), msg As New MsgBoxes
+            form.btnSearch.PerformClick()
+            form.btnExcelOut.PerformClick()
+            Assert.StartsWith("ファイルの書出しに失敗しました。", msg.Texts.Single())
+            Assert.True(form.btnExcelOut.Enabled And form.btnSearch.Enabled And form.btnMainasuInv.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchAfterTheMonthDataArrivesShowsRows()
+        Sql("DELETE FROM DataDate")
+        Using form = Open("A薬局"), msg As New MsgBoxes
+            form.btnSearch.PerformClick()
+            Assert.Equal({"Net-αデータが読み込まれていません。"}, msg.Texts)
+            Sql("INSERT INTO DataDate VALUES ('2024/01', '2024/01/31')")
+            form.btnSearch.PerformClick()
+            Assert.Equal(3, Listed(form).Length)
+        End Using
     End Sub
 
     <Fact>

@@ -56,6 +56,29 @@ Public Class PrdSearchTests
         Assert.StartsWith("""薬剤名"",""単位"",""薬局名"",""現在在庫"",""当月納品"",""2024/01"",""2023_12""", lines(1))
         Assert.Equal(17, lines(1).Split(","c).Length)
         Assert.Equal("""アムロジピン錠5mg"",""錠"",""A薬局"",""120"",""1"",30.5,,10,,,,,,,,,", lines(2))
+        Directory.Delete(Output, True)
+        Using msg As New MsgBoxes, form = Search("アムロ")
+            form.btnExcelOut.PerformClick()
+            Assert.StartsWith("ファイルの書出しに失敗しました。", msg.Texts.Single())
+            Assert.True(form.btnExcelOut.Enabled And form.btnSearch.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsWithoutAnExcelRowChooseCsvAndNullsAreSkipped()
+        Sql("INSERT INTO BasePhData VALUES ('A薬局', 'PhName')")
+        Using form = Search("")
+            Assert.Equal("画面 CSV出力", form.btnExcelOut.Text)
+        End Using
+        Sql("INSERT INTO BasePhData VALUES (NULL, NULL), ('EXCEL', 'EXCEL')")
+        Using form As New PrdSearch, inv As New InvSearch, options As New DataOption
+            form.Show()
+            inv.Show()
+            options.Show()
+            Assert.Equal("画面 EXCEL出力", form.btnExcelOut.Text)
+            Assert.Equal("画面 EXCEL出力", inv.btnExcelOut.Text)
+            Assert.True(options.rbnExcel.Checked)
+        End Using
     End Sub
 
     <Fact>
