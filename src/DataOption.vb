@@ -170,22 +170,22 @@ Public Class DataOption
 
         ' Characters 3 to 10 of each file name are the eight characters matched by "tp????????".
         ' The largest by string comparison wins; for example "12345678" is shown as "1234/56/78".
-        Dim MaxkanaStr As String = ""
+        Dim MaxDateStr As String = ""
         If Not lblNHI_Nai.Text = "「薬価ファイル」がありません" Then
             NHI_Load(lblNHI_Nai.Text, 2)
-            If MaxkanaStr < Mid(lblNHI_Nai.Text, 3, 8) Then MaxkanaStr = Mid(lblNHI_Nai.Text, 3, 8)
+            If MaxDateStr < Mid(lblNHI_Nai.Text, 3, 8) Then MaxDateStr = Mid(lblNHI_Nai.Text, 3, 8)
         End If
         If Not lblNHI_Inj.Text = "「薬価ファイル」がありません" Then
             NHI_Load(lblNHI_Inj.Text, 2)
-            If MaxkanaStr < Mid(lblNHI_Inj.Text, 3, 8) Then MaxkanaStr = Mid(lblNHI_Inj.Text, 3, 8)
+            If MaxDateStr < Mid(lblNHI_Inj.Text, 3, 8) Then MaxDateStr = Mid(lblNHI_Inj.Text, 3, 8)
         End If
         If Not lblNHI_Gai.Text = "「薬価ファイル」がありません" Then
             NHI_Load(lblNHI_Gai.Text, 2)
-            If MaxkanaStr < Mid(lblNHI_Gai.Text, 3, 8) Then MaxkanaStr = Mid(lblNHI_Gai.Text, 3, 8)
+            If MaxDateStr < Mid(lblNHI_Gai.Text, 3, 8) Then MaxDateStr = Mid(lblNHI_Gai.Text, 3, 8)
         End If
         If Not lblNHI_Shi.Text = "「薬価ファイル」がありません" Then
             NHI_Load(lblNHI_Shi.Text, 2)
-            If MaxkanaStr < Mid(lblNHI_Shi.Text, 3, 8) Then MaxkanaStr = Mid(lblNHI_Shi.Text, 3, 8)
+            If MaxDateStr < Mid(lblNHI_Shi.Text, 3, 8) Then MaxDateStr = Mid(lblNHI_Shi.Text, 3, 8)
         End If
 
         Dim DsData As DataSet = New DataSet
@@ -202,7 +202,7 @@ Public Class DataOption
         ComData.CommandText = "DELETE FROM BasePhData Where DataFlag = 'NHI';"
         ComData.ExecuteNonQuery()
         ComData.CommandText = "INSERT INTO BasePhData ( PhData, DataFlag ) SELECT '" & _
-                                Mid(MaxkanaStr, 1, 4) & "/" & Mid(MaxkanaStr, 5, 2) & "/" & Mid(MaxkanaStr, 7, 2) & _
+                                Mid(MaxDateStr, 1, 4) & "/" & Mid(MaxDateStr, 5, 2) & "/" & Mid(MaxDateStr, 7, 2) & _
                                 "', 'NHI' ;"
         ComData.ExecuteNonQuery()
 
@@ -221,8 +221,8 @@ Public Class DataOption
 
         'StartPage の表示も更新
         StartPage.lblNhiDataDate.ForeColor = Color.Black
-        StartPage.lblNhiDataDate.Text = Mid(MaxkanaStr, 1, 4) & "/" & Mid(MaxkanaStr, 5, 2) & "/" & Mid(MaxkanaStr, 7, 2) & "版 読込済"
-        lblNhiDataDate.Text = Mid(MaxkanaStr, 1, 4) & "/" & Mid(MaxkanaStr, 5, 2) & "/" & Mid(MaxkanaStr, 7, 2) & "版 読込済"
+        StartPage.lblNhiDataDate.Text = Mid(MaxDateStr, 1, 4) & "/" & Mid(MaxDateStr, 5, 2) & "/" & Mid(MaxDateStr, 7, 2) & "版 読込済"
+        lblNhiDataDate.Text = Mid(MaxDateStr, 1, 4) & "/" & Mid(MaxDateStr, 5, 2) & "/" & Mid(MaxDateStr, 7, 2) & "版 読込済"
 
     End Sub
 
@@ -267,17 +267,10 @@ Public Class DataOption
         Dim ExcelDs As DataSet = New DataSet
         Dim ExcelDa As OleDbDataAdapter = New OleDbDataAdapter
 
-        Dim ExcelFlag As DataSet = New DataSet
-        Dim ExcelFlagDa As OleDbDataAdapter = New OleDbDataAdapter
-
-        Dim i As Integer = 0
-        Dim j As Integer = 0
-
         ' 1行目の項目位置の確認
 
         Dim Com As OleDbConnection
         Dim ComData As OleDbCommand
-        Dim sqlstr As String = ""
 
         ' adoDBへの接続
         Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
@@ -292,18 +285,18 @@ Public Class DataOption
         Dim xlBook As Microsoft.Office.Interop.Excel.Workbook
         Dim xlSheet As Microsoft.Office.Interop.Excel.Worksheet
         Dim xlApp As Microsoft.Office.Interop.Excel.Application
-        Dim sheetNo As String
+        Dim sheetName As String
 
         ' Excel is started only to read the first worksheet's name, which the OleDb query needs as
         ' "[name$]". This path creates Excel regardless of the rbnExcel/rbnCSV setting.
-        xlApp = CType(CreateObject("Excel.Application"), Microsoft.Office.Interop.Excel.Application)
+        xlApp = CreateObject("Excel.Application")
         xlApp.Workbooks.Open(FileLocation & "\" & FileName, 0)
 
         ' Dir returns the bare file name, which is the key Workbooks uses.
         xlBook = xlApp.Workbooks.Item(Dir(FileLocation & "\" & FileName))
         xlSheet = xlBook.Worksheets.Item(1)
 
-        sheetNo = xlSheet.Name
+        sheetName = xlSheet.Name
 
         xlBook.Close()
         xlApp.Quit()
@@ -312,53 +305,45 @@ Public Class DataOption
         System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
         xlApp = Nothing
 
-        sheetNo = "Select * From [" & sheetNo & "$]"
+        ExcelDa = New OleDbDataAdapter("Select * From [" & sheetName & "$]", excelConnect)
+        ExcelDa.Fill(ExcelDs)
 
-        ExcelFlagDa = New OleDbDataAdapter(sheetNo, excelConnect)
-        ExcelFlagDa.Fill(ExcelFlag)
-
-        Dim PaColNm As String
-        Dim K06ColNm As String
-        Dim K09ColNm As String
-        Dim K10ColNm As String
+        Dim Col12Nm As String
+        Dim Col13Nm As String
+        Dim Col14Nm As String
         Dim NHIcolNum As Integer = 0
 
-        ' Columns 1, 12, 13 and 14 are read by position, so the sheet must have at least 15
+        ' Columns 12, 13 and 14 are read by position, so the sheet must have at least 15
         ' columns or this throws.
-        If IsDBNull(ExcelFlag.Tables(0).Columns(1).ColumnName) Then
-            PaColNm = ""
+        If IsDBNull(ExcelDs.Tables(0).Columns(12).ColumnName) Then
+            Col12Nm = ""
         Else
-            PaColNm = ExcelFlag.Tables(0).Columns(1).ColumnName
+            Col12Nm = ExcelDs.Tables(0).Columns(12).ColumnName
         End If
-        If IsDBNull(ExcelFlag.Tables(0).Columns(12).ColumnName) Then
-            K06ColNm = ""
+        If IsDBNull(ExcelDs.Tables(0).Columns(13).ColumnName) Then
+            Col13Nm = ""
         Else
-            K06ColNm = ExcelFlag.Tables(0).Columns(12).ColumnName
+            Col13Nm = ExcelDs.Tables(0).Columns(13).ColumnName
         End If
-        If IsDBNull(ExcelFlag.Tables(0).Columns(13).ColumnName) Then
-            K09ColNm = ""
+        If IsDBNull(ExcelDs.Tables(0).Columns(14).ColumnName) Then
+            Col14Nm = ""
         Else
-            K09ColNm = ExcelFlag.Tables(0).Columns(13).ColumnName
-        End If
-        If IsDBNull(ExcelFlag.Tables(0).Columns(14).ColumnName) Then
-            K10ColNm = ""
-        Else
-            K10ColNm = ExcelFlag.Tables(0).Columns(14).ColumnName
+            Col14Nm = ExcelDs.Tables(0).Columns(14).ColumnName
         End If
 
         ' The price column is the first of columns 12, 13, 14 whose header contains 薬価. If none
         ' matches, NHIcolNum stays 0 and column 0 is read as the price.
-        If InStr(K06ColNm, "薬価") Then
+        If InStr(Col12Nm, "薬価") Then
             NHIcolNum = 12
-        ElseIf InStr(K09ColNm, "薬価") Then
+        ElseIf InStr(Col13Nm, "薬価") Then
             NHIcolNum = 13
-        ElseIf InStr(K10ColNm, "薬価") Then
+        ElseIf InStr(Col14Nm, "薬価") Then
             NHIcolNum = 14
         End If
 
         ' EXCELファイルの読込
         'エクセルデータ１行と行数確認
-        For ExcelCount = 0 To ExcelFlag.Tables(0).Rows.Count - 1
+        For ExcelCount = 0 To ExcelDs.Tables(0).Rows.Count - 1
             byteLength = 0
 
             ' Defaults for each row: text fields "-" and price "0". A row with all cells empty is
@@ -372,19 +357,19 @@ Public Class DataOption
             tmpRetCalc_Flag = "-"
 
             'データの文字列定義
-            For ComCount = 0 To ExcelFlag.Tables(0).Columns.Count - 1
+            For ComCount = 0 To ExcelDs.Tables(0).Columns.Count - 1
                 tmpData = ""
-                If Not IsDBNull(ExcelFlag.Tables(0).Rows(ExcelCount).Item(ComCount)) Then
-                    tmpData = ExcelFlag.Tables(0).Rows(ExcelCount).Item(ComCount)
-                    byteLength = byteLength + System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(ExcelFlag.Tables(0).Rows(ExcelCount).Item(ComCount))
+                If Not IsDBNull(ExcelDs.Tables(0).Rows(ExcelCount).Item(ComCount)) Then
+                    tmpData = ExcelDs.Tables(0).Rows(ExcelCount).Item(ComCount)
+                    byteLength = byteLength + System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(ExcelDs.Tables(0).Rows(ExcelCount).Item(ComCount))
                     ' Double quotes and apostrophes are removed from every cell value before it is
                     ' stored.
                     tmpData = Replace(tmpData, """", "")
                     tmpData = Replace(tmpData, "'", "")
 
                     'コード番号　KEY
-                    If ComCount = 1 AndAlso ExcelFlag.Tables(0).Rows(ExcelCount).Item(1) <> "" Then
-                        tmpHCode = ExcelFlag.Tables(0).Rows(ExcelCount).Item(1)
+                    If ComCount = 1 AndAlso ExcelDs.Tables(0).Rows(ExcelCount).Item(1) <> "" Then
+                        tmpHCode = ExcelDs.Tables(0).Rows(ExcelCount).Item(1)
                     End If
                     '成分名
                     If ComCount = 2 And Not tmpData = "" Then
@@ -451,14 +436,11 @@ Public Class DataOption
         ComData.CommandText = "UPDATE NHI SET NHI.ProductName = StrConv([NHI]![ProductName],4);"
         ComData.ExecuteNonQuery()
 
-        ExcelDs.Dispose()
-        ExcelDa.Dispose()
-
         excelConnect.Close()
 
         ComData.Dispose()
-        ExcelFlag.Dispose()
-        ExcelFlagDa.Dispose()
+        ExcelDs.Dispose()
+        ExcelDa.Dispose()
         Com.Close()
 
     End Sub
