@@ -39,7 +39,7 @@ Public Class PrdSearch
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
         ' The relative path resolves against the current working directory, not necessarily the
         ' program folder.
-        Dim p As Process = Process.Start(".\Help\H03.pdf")
+        Process.Start(".\Help\H03.pdf")
     End Sub
 
     Private Sub btnHelp_MouseHover(sender As Object, e As EventArgs) Handles btnHelp.MouseHover
@@ -91,33 +91,27 @@ Public Class PrdSearch
         Dim objds1 As New DataSet()
         Dim objda1 As New OleDb.OleDbDataAdapter()
         Dim objcon1 As OleDbConnection
-        Dim objcom1 As OleDbCommand
-        Dim objds3 As New DataSet()
-        Dim sSQL As String = ""
-        Dim objda2 As New OleDb.OleDbDataAdapter()
-        Dim sSQL5 As String = "" 'ＳＱL文
+        Dim sSQL As String = "" 'ＳＱL文
 
         '  データベースに接続
         objcon1 = New OleDbConnection(
             "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         objcon1.Open()
 
-        objcom1 = objcon1.CreateCommand()
-
         'データ出力種別に関する入力がされているかチェック
         '「出力種別」現場入力でセットしているフラグとその内容
         'ＳＱＬ文
-        sSQL5 = "SELECT PhData, DataFlag FROM(BasePhData);"
+        sSQL = "SELECT PhData, DataFlag FROM(BasePhData);"
 
         'データアダプタを作成してデータセットに抽出データを取得する（処理対象データ）
-        objda2 = New OleDb.OleDbDataAdapter(sSQL5, objcon1)
+        objda1 = New OleDb.OleDbDataAdapter(sSQL, objcon1)
         'データセットにデータ取り込み
-        objda2.Fill(objds3, "NewTBL")
+        objda1.Fill(objds1, "NewTBL")
 
         Dim objdr As DataRow
         btnExcelOut.Text = "画面 CSV出力"
-        If objds3.Tables(0).Rows.Count > 0 Then
-            For Each objdr In objds3.Tables(0).Rows
+        If objds1.Tables(0).Rows.Count > 0 Then
+            For Each objdr In objds1.Tables(0).Rows
                 If objdr("DataFlag").ToString = "EXCEL" Then
                     If objdr("PhData").ToString = "EXCEL" Then
                         btnExcelOut.Text = "画面 EXCEL出力"
@@ -131,9 +125,6 @@ Public Class PrdSearch
         End If
 
         '   後始末
-        objds3.Dispose()
-        objda2.Dispose()
-        objcom1.Dispose()
         objds1.Dispose() '処理対象データセットの解放
         objda1.Dispose() '処理対象データアダプタの解放
         objcon1.Close()
@@ -803,12 +794,9 @@ Public Class PrdSearch
         Dim CrRxNo_12 As String = ""
 
         '計算結果の書き込み
-        Dim rowdex As Integer = 1
         Dim objrow As DataRow '行
         If objds1.Tables(0).Rows.Count > 0 Then
             For Each objrow In objds1.Tables(0).Rows
-                rowdex = rowdex + 1
-
                 ' A null field becomes an empty string, so each data line keeps 17 comma-separated
                 ' fields.
                 If Not IsDBNull(objrow("PrdName")) Then
