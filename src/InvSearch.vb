@@ -52,7 +52,7 @@ Public Class InvSearch
 
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
         ' The relative path resolves against the current working directory.
-        Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(".\Help\H04.pdf")
+        System.Diagnostics.Process.Start(".\Help\H04.pdf")
     End Sub
     Private Sub btnHelp_MouseHover(sender As Object, e As EventArgs) Handles btnHelp.MouseHover
         lblExplanation.Text = "ヘルプを表示します。"
@@ -1123,9 +1123,8 @@ Public Class InvSearch
         End If
         da.Fill(ds, "NewTBL")
         '----------------------------------------
-        '2. CSVファイル作成
+        'CSVファイル作成
         '----------------------------------------
-        Dim count As Integer = 0
         Dim Periodterm As String = ""
         If rbn03M.Checked = True Then
             Periodterm = "3か月"
@@ -1145,7 +1144,7 @@ Public Class InvSearch
             FilePathCSV = FilePathEX & "\マイナス在庫_" & Trim(cbbPhName.SelectedValue.ToString) & ".csv"
         End If
         '書出ファイル宣言
-        '(0)Encoding.GetEncoding("")でOSごとに文字コードを指定する 
+        'Encoding.GetEncoding("")でOSごとに文字コードを指定する 
         Dim objWriter As System.IO.StreamWriter
         Try
             objWriter = New System.IO.StreamWriter(FilePathCSV, False, System.Text.Encoding.GetEncoding("shift_jis"))
@@ -1154,15 +1153,15 @@ Public Class InvSearch
             MsgBox("ファイルの書出しに失敗しました。" & vbCrLf & ex.Message)
             Exit Sub
         End Try
-        Dim dataFromArray As String = ""
+        Dim csvLine As String = ""
         If lblButtonStatus.Text = "Furyou" Then
-            dataFromArray = """" & cbbPhName.SelectedValue.ToString & " 不動在庫_" & Periodterm & """"
+            csvLine = """" & cbbPhName.SelectedValue.ToString & " 不動在庫_" & Periodterm & """"
         ElseIf lblButtonStatus.Text = "Mainasu" Then
-            dataFromArray = """" & cbbPhName.SelectedValue.ToString & " マイナス在庫" & """"
+            csvLine = """" & cbbPhName.SelectedValue.ToString & " マイナス在庫" & """"
         End If
-        objWriter.WriteLine(dataFromArray)
-        dataFromArray = """" & "薬剤名" & """," & """" & "単位" & """," & """" & "薬局名" & """," & """" & "現在在庫" & """," & """" & "当月納品" & """," & """" & RecentDataTerm(1) & """," & """" & RecentDataTerm(2) & """," & """" & RecentDataTerm(3) & """," & """" & RecentDataTerm(4) & """," & """" & RecentDataTerm(5) & """," & """" & RecentDataTerm(6) & """," & """" & RecentDataTerm(7) & """," & """" & RecentDataTerm(8) & """," & """" & RecentDataTerm(9) & """," & """" & RecentDataTerm(10) & """," & """" & RecentDataTerm(11) & """," & """" & RecentDataTerm(12) & """"
-        objWriter.WriteLine(dataFromArray)
+        objWriter.WriteLine(csvLine)
+        csvLine = """" & "薬剤名" & """," & """" & "単位" & """," & """" & "薬局名" & """," & """" & "現在在庫" & """," & """" & "当月納品" & """," & """" & RecentDataTerm(1) & """," & """" & RecentDataTerm(2) & """," & """" & RecentDataTerm(3) & """," & """" & RecentDataTerm(4) & """," & """" & RecentDataTerm(5) & """," & """" & RecentDataTerm(6) & """," & """" & RecentDataTerm(7) & """," & """" & RecentDataTerm(8) & """," & """" & RecentDataTerm(9) & """," & """" & RecentDataTerm(10) & """," & """" & RecentDataTerm(11) & """," & """" & RecentDataTerm(12) & """"
+        objWriter.WriteLine(csvLine)
         Dim onerow As DataRow
         Dim prdName As String
         prdName = ""
@@ -1198,11 +1197,8 @@ Public Class InvSearch
         rxNo11 = ""
         Dim rxNo12 As String
         rxNo12 = ""
-        Dim i As Integer
-        i = 1
         If ds.Tables(0).Rows.Count > 0 Then
             For Each onerow In ds.Tables(0).Rows
-                i = i + 1
                 If Not (IsDBNull(onerow("PrdName"))) Then
                     prdName = CStr(onerow("PrdName"))
                 Else
@@ -1290,8 +1286,8 @@ Public Class InvSearch
                 End If
                 ' Name, unit, store, stock and delivery are quoted; the twelve month values are
                 ' not. Null fields become empty, so an empty month shows as two adjacent commas.
-                dataFromArray = """" & prdName & """" & "," & """" & prdUnit & """" & "," & """" & phName & """" & "," & """" & invNo & """" & "," & """" & purchaseNo & """" & "," & rxNo01 & "," & rxNo02 & "," & rxNo03 & "," & rxNo04 & "," & rxNo05 & "," & rxNo06 & "," & rxNo07 & "," & rxNo08 & "," & rxNo09 & "," & rxNo10 & "," & rxNo11 & "," & rxNo12
-                objWriter.WriteLine(dataFromArray)
+                csvLine = """" & prdName & """" & "," & """" & prdUnit & """" & "," & """" & phName & """" & "," & """" & invNo & """" & "," & """" & purchaseNo & """" & "," & rxNo01 & "," & rxNo02 & "," & rxNo03 & "," & rxNo04 & "," & rxNo05 & "," & rxNo06 & "," & rxNo07 & "," & rxNo08 & "," & rxNo09 & "," & rxNo10 & "," & rxNo11 & "," & rxNo12
+                objWriter.WriteLine(csvLine)
             Next
         End If
         ds.Dispose()
