@@ -481,20 +481,20 @@ Public Class InvSearch
         Dim yearData As Integer
         Dim mnthData As Integer
         Dim ds As New DataSet()
-        Dim da_mst As New System.Data.OleDb.OleDbDataAdapter
-        Dim dr_mst As DataRow
-        Dim sql_mst As String = ""
+        Dim da As New System.Data.OleDb.OleDbDataAdapter
+        Dim dr As DataRow
+        Dim sql As String = ""
         ErrFlag = ""
         cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         cn.Open()
         cmd = cn.CreateCommand
         ' TOP 1 on the descending order takes the newest month.
-        sql_mst = "SELECT top 1 DataDate.DataYearMonth, DataDate.CreatedDate FROM(DataDate) ORDER BY DataDate.DataYearMonth DESC;"
-        da_mst = New System.Data.OleDb.OleDbDataAdapter(sql_mst, cn)
-        da_mst.Fill(ds, "NewTBL")
+        sql = "SELECT top 1 DataDate.DataYearMonth, DataDate.CreatedDate FROM(DataDate) ORDER BY DataDate.DataYearMonth DESC;"
+        da = New System.Data.OleDb.OleDbDataAdapter(sql, cn)
+        da.Fill(ds, "NewTBL")
         If ds.Tables(0).Rows.Count > 0 Then
-            For Each dr_mst In ds.Tables(0).Rows
-                RecentDataTerm(1) = dr_mst("DataYearMonth")
+            For Each dr In ds.Tables(0).Rows
+                RecentDataTerm(1) = dr("DataYearMonth")
             Next
         Else
             ' Without imported month data the labels cannot be built, so the search is flagged
@@ -506,7 +506,7 @@ Public Class InvSearch
         End If
         cmd.Dispose()
         ds.Dispose()
-        da_mst.Dispose()
+        da.Dispose()
         cn.Close()
         '年月日を納品期間に変換する
         yearData = 0
@@ -650,7 +650,7 @@ Public Class InvSearch
         End If
         cmd.Dispose()
         ds.Dispose()
-        da_mst.Dispose()
+        da.Dispose()
         cn.Close()
     End Sub
     Private Sub dgvData_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgvData.CellFormatting
@@ -783,7 +783,7 @@ Public Class InvSearch
         Dim cmd As System.Data.OleDb.OleDbCommand
         Dim ds As New DataSet()
         Dim da As New System.Data.OleDb.OleDbDataAdapter
-        Dim sqlda As String = ""
+        Dim sql As String = ""
         Dim fileFormat As Excel.XlFileFormat
         cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         cn.Open()
@@ -845,25 +845,25 @@ Public Class InvSearch
             cmd.ExecuteNonQuery()
             'btnSearchのイベントで実行(初期化ボタンは除く)
             If cbbPhName.SelectedValue.ToString = " 全店舗" Then
-                sqlda = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
+                sql = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
                     "FROM CrossCalc INNER JOIN SelectedPrd_1 ON (CrossCalc.PrdUnit = SelectedPrd_1.PrdUnit) AND (CrossCalc.PrdName = SelectedPrd_1.PrdName) " &
                     " AND (CrossCalc.PhName = SelectedPrd_1.PhName) " &
                     " WHERE ((CrossCalc.InvNo <> 0)) Order By CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.InvNo DESC;"
             Else
-                sqlda = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
+                sql = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
                      "FROM CrossCalc INNER JOIN SelectedPrd_2 ON (CrossCalc.PrdUnit = SelectedPrd_2.PrdUnit) AND (CrossCalc.PrdName = SelectedPrd_2.PrdName) " &
                      "Order By CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.InvNo DESC;"
             End If
         ElseIf lblButtonStatus.Text = "Mainasu" Then
             If cbbPhName.SelectedValue.ToString = " 全店舗" Then
-                sqlda = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
+                sql = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
                         "FROM CrossCalc WHERE (((CrossCalc.InvNo)<0));"
             Else
-                sqlda = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
+                sql = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
                         "FROM(CrossCalc) WHERE (((CrossCalc.PhName)=?) AND ((CrossCalc.InvNo)<0));"
             End If
         End If
-        da = New System.Data.OleDb.OleDbDataAdapter(sqlda, cn)
+        da = New System.Data.OleDb.OleDbDataAdapter(sql, cn)
         If lblButtonStatus.Text = "Mainasu" AndAlso cbbPhName.SelectedValue.ToString <> " 全店舗" Then
             da.SelectCommand.Parameters.AddWithValue("?", cbbPhName.SelectedValue.ToString)
         End If
@@ -1039,7 +1039,7 @@ Public Class InvSearch
         Dim cmd As System.Data.OleDb.OleDbCommand
         Dim ds As New DataSet()
         Dim da As New System.Data.OleDb.OleDbDataAdapter
-        Dim sqlda As String = ""
+        Dim sql As String = ""
         cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         cn.Open()
         cmd = cn.CreateCommand
@@ -1099,25 +1099,25 @@ Public Class InvSearch
             cmd.ExecuteNonQuery()
             'btnSearchのイベントで実行(初期化ボタンは除く)
             If cbbPhName.SelectedValue.ToString = " 全店舗" Then
-                sqlda = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
+                sql = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
                     "FROM CrossCalc INNER JOIN SelectedPrd_1 ON (CrossCalc.PrdUnit = SelectedPrd_1.PrdUnit) AND (CrossCalc.PrdName = SelectedPrd_1.PrdName) " &
                     " AND (CrossCalc.PhName = SelectedPrd_1.PhName) " &
                     " WHERE ((CrossCalc.InvNo <> 0)) Order By CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.InvNo DESC;"
             Else
-                sqlda = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
+                sql = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
                      "FROM CrossCalc INNER JOIN SelectedPrd_2 ON (CrossCalc.PrdUnit = SelectedPrd_2.PrdUnit) AND (CrossCalc.PrdName = SelectedPrd_2.PrdName) " &
                      "Order By CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.InvNo DESC;"
             End If
         ElseIf lblButtonStatus.Text = "Mainasu" Then
             If cbbPhName.SelectedValue.ToString = " 全店舗" Then
-                sqlda = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
+                sql = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
                         "FROM CrossCalc WHERE (((CrossCalc.InvNo)<0));"
             Else
-                sqlda = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
+                sql = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, CrossCalc.InvNo, CrossCalc.PurchaseNo, CrossCalc.RxNo_01, CrossCalc.RxNo_02, CrossCalc.RxNo_03, CrossCalc.RxNo_04, CrossCalc.RxNo_05, CrossCalc.RxNo_06, CrossCalc.RxNo_07, CrossCalc.RxNo_08, CrossCalc.RxNo_09, CrossCalc.RxNo_10, CrossCalc.RxNo_11, CrossCalc.RxNo_12, CrossCalc.CreatedDate " &
                         "FROM(CrossCalc) WHERE (((CrossCalc.PhName)=?) AND ((CrossCalc.InvNo)<0));"
             End If
         End If
-        da = New System.Data.OleDb.OleDbDataAdapter(sqlda, cn)
+        da = New System.Data.OleDb.OleDbDataAdapter(sql, cn)
         If lblButtonStatus.Text = "Mainasu" AndAlso cbbPhName.SelectedValue.ToString <> " 全店舗" Then
             da.SelectCommand.Parameters.AddWithValue("?", cbbPhName.SelectedValue.ToString)
         End If

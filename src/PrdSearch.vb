@@ -779,7 +779,7 @@ Public Class PrdSearch
         Dim CrPrdUnit As String = ""
         Dim CrPhName As String = ""
         Dim CrInvNo As String = ""
-        Dim CrPurChaseNo As String = ""
+        Dim CrPurchaseNo As String = ""
         Dim CrRxNo_01 As String = ""
         Dim CrRxNo_02 As String = ""
         Dim CrRxNo_03 As String = ""
@@ -824,9 +824,9 @@ Public Class PrdSearch
                 End If
 
                 If Not IsDBNull(objrow("PurchaseNo")) Then
-                    CrPurChaseNo = objrow("PurchaseNo")
+                    CrPurchaseNo = objrow("PurchaseNo")
                 Else
-                    CrPurChaseNo = ""
+                    CrPurchaseNo = ""
                 End If
 
                 If Not IsDBNull(objrow("RxNo_01")) Then
@@ -903,7 +903,7 @@ Public Class PrdSearch
 
                 ' The first five fields are quoted, and the twelve prescription quantities are
                 ' written bare.
-                OutLine = """" & CrPrdName & """" & "," & """" & CrPrdUnit & """" & "," & """" & CrPhName & """" & "," & """" & CrInvNo & """" & "," & """" & CrPurChaseNo & """" & "," & CrRxNo_01 & "," & CrRxNo_02 & "," & CrRxNo_03 & "," & CrRxNo_04 & "," & CrRxNo_05 & "," & CrRxNo_06 & "," & CrRxNo_07 & "," & CrRxNo_08 & "," & CrRxNo_09 & "," & CrRxNo_10 & "," & CrRxNo_11 & "," & CrRxNo_12
+                OutLine = """" & CrPrdName & """" & "," & """" & CrPrdUnit & """" & "," & """" & CrPhName & """" & "," & """" & CrInvNo & """" & "," & """" & CrPurchaseNo & """" & "," & CrRxNo_01 & "," & CrRxNo_02 & "," & CrRxNo_03 & "," & CrRxNo_04 & "," & CrRxNo_05 & "," & CrRxNo_06 & "," & CrRxNo_07 & "," & CrRxNo_08 & "," & CrRxNo_09 & "," & CrRxNo_10 & "," & CrRxNo_11 & "," & CrRxNo_12
 
                 sw.WriteLine(OutLine)
             Next
