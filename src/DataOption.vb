@@ -40,11 +40,8 @@ Public Class DataOption
     Private Sub rbnExcel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnExcel.CheckedChanged
         If rbnExcel.Checked = False Then Exit Sub
 
-        Dim DsData As DataSet = New DataSet
-        Dim DaData As OleDbDataAdapter = New OleDbDataAdapter
         Dim ComData As OleDbCommand
         Dim Com As OleDbConnection
-        Dim SQLstr As String = ""
 
         'EXCEL Insert
         Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
@@ -58,8 +55,6 @@ Public Class DataOption
         ComData.ExecuteNonQuery()
 
         ComData.Dispose()
-        DsData.Dispose()
-        DaData.Dispose()
         Com.Close()
     End Sub
 
@@ -69,11 +64,8 @@ Public Class DataOption
     Private Sub rbnCSV_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnCSV.CheckedChanged
         If rbnCSV.Checked = False Then Exit Sub
 
-        Dim DsData As DataSet = New DataSet
-        Dim DaData As OleDbDataAdapter = New OleDbDataAdapter
         Dim ComData As OleDbCommand
         Dim Com As OleDbConnection
-        Dim SQLstr As String = ""
 
         'EXCEL Insert
         Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
@@ -87,8 +79,6 @@ Public Class DataOption
         ComData.ExecuteNonQuery()
 
         ComData.Dispose()
-        DsData.Dispose()
-        DaData.Dispose()
         Com.Close()
     End Sub
 
@@ -188,11 +178,8 @@ Public Class DataOption
             If MaxDateStr < Mid(lblNHI_Shi.Text, 3, 8) Then MaxDateStr = Mid(lblNHI_Shi.Text, 3, 8)
         End If
 
-        Dim DsData As DataSet = New DataSet
-        Dim DaData As OleDbDataAdapter = New OleDbDataAdapter
         Dim ComData As OleDbCommand
         Dim Com As OleDbConnection
-        Dim SQLstr As String = ""
 
         Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         Com.Open()
@@ -211,9 +198,6 @@ Public Class DataOption
                                 " SET CrossCalc.PrdCompound = [NHI]![CompName], CrossCalc.JeFlag = [NHI]![GE_Flag] & [NHI]![NP_Flag] & [NHI]![RetCalc_Flag];"
         ComData.ExecuteNonQuery()
 
-
-        DsData.Dispose()
-        DaData.Dispose()
         Com.Close()
 
         ' Fills the bar even when the per-row estimate fell short.
@@ -227,11 +211,8 @@ Public Class DataOption
     End Sub
 
     Private Sub NHI_Delete()
-        Dim DSname As DataSet = New DataSet
-        Dim DANm As OleDbDataAdapter = New OleDbDataAdapter
         Dim CMNm As OleDbCommand
         Dim CONm As OleDbConnection
-        Dim SQLstr As String = ""
 
         CONm = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         CONm.Open()
@@ -241,8 +222,6 @@ Public Class DataOption
         CMNm.ExecuteNonQuery()
 
         CMNm.Dispose()
-        DSname.Dispose()
-        DANm.Dispose()
         CONm.Close()
     End Sub
 
@@ -519,7 +498,6 @@ Public Class DataOption
 
         Dim DsData As DataSet = New DataSet
         Dim DaData As OleDbDataAdapter = New OleDbDataAdapter
-        Dim ComData As OleDbCommand
         Dim Com As OleDbConnection
         Dim SQLstr As String = ""
         Dim MyRow As DataRow
@@ -527,7 +505,6 @@ Public Class DataOption
         ' adoDBへの接続
         Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         Com.Open()
-        ComData = Com.CreateCommand
 
         ' Reads every BasePhData row; flags other than PhName and EXCEL are ignored here.
         SQLstr = "SELECT PhData, DataFlag FROM(BasePhData);"
@@ -551,7 +528,6 @@ Public Class DataOption
             Next
         End If
 
-        ComData.Dispose()
         DsData.Dispose()
         DaData.Dispose()
         Com.Close()
@@ -562,14 +538,12 @@ Public Class DataOption
 
         Dim DsData As DataSet = New DataSet
         Dim DaData As OleDbDataAdapter = New OleDbDataAdapter
-        Dim ComData As OleDbCommand
         Dim Com As OleDbConnection
         Dim SQLstr As String = ""
 
         ' adoDBへの接続
         Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         Com.Open()
-        ComData = Com.CreateCommand
 
         SQLstr = "SELECT PhNameList.PhName FROM(PhNameList) ORDER BY PhNameList.PhName;"
 
@@ -581,7 +555,6 @@ Public Class DataOption
         cbbPhName.DisplayMember = "PhName"
         cbbPhName.ValueMember = "Phname"
 
-        ComData.Dispose()
         DsData.Dispose()
         DaData.Dispose()
         Com.Close()
@@ -594,11 +567,8 @@ Public Class DataOption
         If cbbPhName.SelectedValue Is Nothing Then
         Else
 
-            Dim DsData As DataSet = New DataSet
-            Dim DaData As OleDbDataAdapter = New OleDbDataAdapter
             Dim ComData As OleDbCommand
             Dim Com As OleDbConnection
-            Dim SQLstr As String = ""
 
             ' adoDBへの接続
             Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
@@ -614,8 +584,6 @@ Public Class DataOption
             ComData.ExecuteNonQuery()
 
             ComData.Dispose()
-            DsData.Dispose()
-            DaData.Dispose()
             Com.Close()
             MsgBox("表示基準薬局を変更しました。")
         End If
@@ -638,7 +606,6 @@ Public Class DataOption
 
         Dim DsData As DataSet = New DataSet
         Dim DaData As OleDbDataAdapter = New OleDbDataAdapter
-        Dim ComData As OleDbCommand
         Dim Com As OleDbConnection
         Dim SQLstr As String = ""
         Dim MyRow As DataRow
@@ -646,7 +613,6 @@ Public Class DataOption
         ' adoDBへの接続
         Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         Com.Open()
-        ComData = Com.CreateCommand
 
         SQLstr = "SELECT DataFolder.DataFolderName FROM DataFolder;"
 
@@ -664,7 +630,6 @@ Public Class DataOption
             Next
         End If
 
-        ComData.Dispose()
         DsData.Dispose()
         DaData.Dispose()
         Com.Close()
@@ -689,11 +654,8 @@ Public Class DataOption
         Dim Msg As String = "設定を変更保存してよろしいですか？"
         If MsgBox(Msg, MsgBoxStyle.Information + MsgBoxStyle.YesNo) = vbNo Then Exit Sub
 
-        Dim DsData As DataSet = New DataSet
-        Dim DaData As OleDbDataAdapter = New OleDbDataAdapter
         Dim ComData As OleDbCommand
         Dim Com As OleDbConnection
-        Dim SQLstr As String = ""
 
         ' adoDBへの接続
         Com = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
@@ -709,8 +671,6 @@ Public Class DataOption
         ComData.ExecuteNonQuery()
 
         ComData.Dispose()
-        DsData.Dispose()
-        DaData.Dispose()
         Com.Close()
 
     End Sub

@@ -151,7 +151,6 @@ Public Class InvSearch
     Private Sub CorrectDataList()
         '　フォームロード時に実行
         Dim cn As System.Data.OleDb.OleDbConnection
-        Dim cmd As System.Data.OleDb.OleDbCommand
         Dim sql As String = ""
         Dim dsPhName As New DataSet()
         Dim da As New System.Data.OleDb.OleDbDataAdapter
@@ -163,7 +162,6 @@ Public Class InvSearch
         Dim daExcel As New System.Data.OleDb.OleDbDataAdapter
         cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         cn.Open()
-        cmd = cn.CreateCommand
 
         sql = "SELECT PhNameList.PhName FROM(PhNameList) ORDER BY PhNameList.PhName;"
         da = New System.Data.OleDb.OleDbDataAdapter(sql, cn)
@@ -198,7 +196,6 @@ Public Class InvSearch
 
         ds.Dispose()
         daExcel.Dispose()
-        cmd.Dispose()
         dsPhName.Dispose()
         da.Dispose()
         cn.Close()
@@ -477,7 +474,6 @@ Public Class InvSearch
     ''' </summary>
     Private Sub RecentSearch()
         Dim cn As New System.Data.OleDb.OleDbConnection
-        Dim cmd As New System.Data.OleDb.OleDbCommand
         Dim yearData As Integer
         Dim mnthData As Integer
         Dim ds As New DataSet()
@@ -487,7 +483,6 @@ Public Class InvSearch
         ErrFlag = ""
         cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         cn.Open()
-        cmd = cn.CreateCommand
         ' TOP 1 on the descending order takes the newest month.
         sql = "SELECT top 1 DataDate.DataYearMonth, DataDate.CreatedDate FROM(DataDate) ORDER BY DataDate.DataYearMonth DESC;"
         da = New System.Data.OleDb.OleDbDataAdapter(sql, cn)
@@ -504,7 +499,6 @@ Public Class InvSearch
             cn.Close()
             Return
         End If
-        cmd.Dispose()
         ds.Dispose()
         da.Dispose()
         cn.Close()
@@ -648,7 +642,6 @@ Public Class InvSearch
         Else
             RecentDataTerm(12) = yearData & "_" & mnthData
         End If
-        cmd.Dispose()
         ds.Dispose()
         da.Dispose()
         cn.Close()

@@ -138,7 +138,6 @@ Public Class PrdSearch
     Private Sub RecentSearch()
         'DB接続
         Dim objcon1 As New OleDbConnection
-        Dim objcom1 As New OleDbCommand
         Dim iYear As Integer, iMonth As Integer
         Dim objds1 As New DataSet()
         Dim objda1 As New OleDb.OleDbDataAdapter()
@@ -148,7 +147,6 @@ Public Class PrdSearch
         objcon1 = New OleDbConnection(
             "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         objcon1.Open()
-        objcom1 = objcon1.CreateCommand()
 
         ' Only the newest DataYearMonth is kept. If the field is text, DESC picks the latest month
         ' only when the values are year first and zero padded, which is the same layout the Mid
@@ -171,7 +169,6 @@ Public Class PrdSearch
             Exit Sub
         End If
         '後始末
-        objcom1.Dispose()
         objds1.Dispose()
         objda1.Dispose()
         objcon1.Close()
@@ -319,7 +316,6 @@ Public Class PrdSearch
         End If
 
         '後始末
-        objcom1.Dispose()
         objds1.Dispose()
         objda1.Dispose()
         objcon1.Close()
@@ -330,7 +326,6 @@ Public Class PrdSearch
     ''' </summary>
     Private Sub DoSearch()
         Dim objcon1 As New OleDbConnection
-        Dim objcom1 As New OleDbCommand
         Dim objds1 As New DataSet()
         Dim objda1 As New OleDb.OleDbDataAdapter()
         Dim objrow As DataRow
@@ -339,7 +334,6 @@ Public Class PrdSearch
         objcon1 = New OleDbConnection(
             "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         objcon1.Open()
-        objcom1 = objcon1.CreateCommand()
 
         sSQL = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, " &
                "CrossCalc.InvNo, CrossCalc.PurchaseNo, " &
@@ -518,7 +512,6 @@ Public Class PrdSearch
         dgvData.Columns(0).DefaultCellStyle.Font = New System.Drawing.Font("MS ゴシック", 8, FontStyle.Regular)
 
         '後始末
-        objcom1.Dispose()
         objds1.Dispose()
         objda1.Dispose()
         objcon1.Close()
@@ -552,15 +545,12 @@ Public Class PrdSearch
         Dim objds1 As New DataSet()
         Dim objda1 As New OleDb.OleDbDataAdapter()
         Dim objcon1 As OleDbConnection
-        Dim objcom1 As OleDbCommand
         Dim sSQL As String = ""
 
         '  データベースに接続
         objcon1 = New OleDbConnection(
             "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=C:\YosoZaiko\DB\YosoZaiko.accdb")
         objcon1.Open()
-
-        objcom1 = objcon1.CreateCommand()
 
         sSQL = "SELECT CrossCalc.PrdName, CrossCalc.PrdUnit, CrossCalc.PhName, " &
                "CrossCalc.InvNo, CrossCalc.PurchaseNo, " &
@@ -588,7 +578,6 @@ Public Class PrdSearch
             xlsBook.Application.Visible = False 'Excelを非表示に
 
             Dim iRowExcel As Integer = 0
-            Dim sRangeBase As String = ""
             With xlsSheet
                 ' Row 1 holds the title, row 2 the headers, and data starts at row 3, so iRowExcel
                 ' ends at 2 plus the number of rows.
