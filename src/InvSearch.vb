@@ -866,7 +866,7 @@ Public Class InvSearch
             ' below, which points the user to CSV output.
             xlsApp = CreateObject("Excel.Application")
             xlsBook = xlsApp.Workbooks.Add()
-            xlsSheet = CType(xlsBook.Sheets("Sheet1"), Excel.Worksheet)
+            xlsSheet = xlsBook.Sheets("Sheet1")
             '　APPの表示非表示設定
             xlsBook.Application.Visible = False
             Dim i As Integer

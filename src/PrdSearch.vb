@@ -574,7 +574,7 @@ Public Class PrdSearch
             xlsApp = CreateObject("Excel.Application") 'アプリケーションを生成
             xlsBook = xlsApp.Workbooks.Add() 'ブックを生成
 
-            xlsSheet = CType(xlsBook.Sheets("Sheet1"), Excel.Worksheet) 'シートを生成
+            xlsSheet = xlsBook.Sheets("Sheet1") 'シートを生成
             xlsBook.Application.Visible = False 'Excelを非表示に
 
             Dim iRowExcel As Integer = 0
